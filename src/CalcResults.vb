@@ -264,15 +264,15 @@ Public Module CalcResults
         End Property
 
         ''' <summary>
-        ''' The stored value is kept, but reads return 0 while bSCESuper is set and iDefaultUtility
-        ''' is Utility.Sce. SaveMeasureResults applies the same test, so 0 is also what gets
+        ''' The stored value is kept, but reads return 0 while bBELRAVELSuper is set and iDefaultUtility
+        ''' is Utility.BELRAVEL. SaveMeasureResults applies the same test, so 0 is also what gets
         ''' written.
         ''' </summary>
         Public Property Incentive() As Double
             Get
                 'Referencing global variables summer 2014!
 
-                If bSCESuper And iDefaultUtility = Utility.Sce Then
+                If bBELRAVELSuper And iDefaultUtility = Utility.BELRAVEL Then
                     Incentive = 0
                 Else
                     Incentive = m_Incentive
@@ -509,7 +509,7 @@ Public Module CalcResults
                     objRS.Fields("SavedTherm").Value = Math.Max(0, SavedTherms + m_EarlyRetirementTherms)
 
                     'Referencing global variables summer 2014!
-                    objRS.Fields("Incentive").Value = IIf(bSCESuper And iDefaultUtility = Utility.Sce, 0, Math.Max(0, m_Incentive + m_EarlyRetirementBonus))
+                    objRS.Fields("Incentive").Value = IIf(bBELRAVELSuper And iDefaultUtility = Utility.BELRAVEL, 0, Math.Max(0, m_Incentive + m_EarlyRetirementBonus))
                     objRS.Fields("EarlyRetirementKWh").Value = m_EarlyRetirementKWH
                     objRS.Fields("EarlyRetirementTherm").Value = m_EarlyRetirementTherms
                     objRS.Fields("EarlyRetirementBonus").Value = m_EarlyRetirementBonus
@@ -523,7 +523,7 @@ Public Module CalcResults
                     objRS.Fields("SavedKWh").Value = Math.Max(0, SavedKWH)
                     objRS.Fields("SavedTherm").Value = Math.Max(0, SavedTherms)
                     'Referencing global vairables summer 2014!
-                    objRS.Fields("Incentive").Value = IIf(bSCESuper And iDefaultUtility = Utility.Sce, 0, Math.Max(0, m_Incentive))
+                    objRS.Fields("Incentive").Value = IIf(bBELRAVELSuper And iDefaultUtility = Utility.BELRAVEL, 0, Math.Max(0, m_Incentive))
                     ' Early-retirement and Standard columns are written as zero so a measure that
                     ' no longer has early retirement does not keep old amounts.
                     objRS.Fields("EarlyRetirementKWh").Value = 0

@@ -353,15 +353,15 @@ Friend Class FanSystem6
             ' the existing fan. With only bNeedsDAF, the proposed fan is kept and its DriveMotor
             ' comes from the existing fan.
             If bNeedsBD And bNeedsDAF Then
-                _MeasureInfo.ProposedFans(iLoop) = CType(_MeasureInfo.Item(iLoop).Clone, FanProperties)
+                _MeasureInfo.ProposedFans(iLoop) = CType(_MeasureInfo.BaselineFans(iLoop).Clone, FanProperties)
             ElseIf bNeedsBD Then
                 ' The proposed DriveMotor must be cloned before the next line replaces the
                 ' proposed fan, or it is lost.
                 dDriveMotor = CType(_MeasureInfo.ProposedFans(iLoop).DriveMotor.Clone, DriveMotor)
-                _MeasureInfo.ProposedFans(iLoop) = CType(_MeasureInfo.Item(iLoop).Clone, FanProperties)
+                _MeasureInfo.ProposedFans(iLoop) = CType(_MeasureInfo.BaselineFans(iLoop).Clone, FanProperties)
                 _MeasureInfo.ProposedFans(iLoop).DriveMotor = CType(dDriveMotor.Clone, DriveMotor)
             ElseIf bNeedsDAF Then
-                _MeasureInfo.ProposedFans(iLoop).DriveMotor = CType(_MeasureInfo.Item(iLoop).DriveMotor.Clone, DriveMotor)
+                _MeasureInfo.ProposedFans(iLoop).DriveMotor = CType(_MeasureInfo.BaselineFans(iLoop).DriveMotor.Clone, DriveMotor)
             End If
 
             ' From here on bNeedsBD is reused to mean a rubber chain drive was selected. The
@@ -391,7 +391,7 @@ Friend Class FanSystem6
                 End If
             ElseIf _MeasureInfo.ProposedFans(iLoop).ControlType = ControlTypes.AXIAL_VARIABLE_SPEED_DRIVE Or _
                                                             _MeasureInfo.ProposedFans(iLoop).ControlType = ControlTypes.CENTRIFUGAL_VARIABLE_SPEED_DRIVE Then
-                _MeasureInfo.ProposedFans(iLoop).ControlType = _MeasureInfo.Item(iLoop).ControlType
+                _MeasureInfo.ProposedFans(iLoop).ControlType = _MeasureInfo.BaselineFans(iLoop).ControlType
             End If
 
             ' Same rule for the drive. A rubber chain drive that is no longer selected reverts to
@@ -399,7 +399,7 @@ Friend Class FanSystem6
             If bNeedsBD Then
                 _MeasureInfo.ProposedFans(iLoop).DriveType = DriveTypes.RUBBER_CHAIN
             ElseIf _MeasureInfo.ProposedFans(iLoop).DriveType = DriveTypes.RUBBER_CHAIN Then
-                _MeasureInfo.ProposedFans(iLoop).DriveType = _MeasureInfo.Item(iLoop).DriveType
+                _MeasureInfo.ProposedFans(iLoop).DriveType = _MeasureInfo.BaselineFans(iLoop).DriveType
             End If
         Next iLoop
 

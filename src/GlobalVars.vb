@@ -165,6 +165,9 @@ Module GlobalVars
 
     Public bBELRAVELSuper As Boolean
     Public bShowAllResults As Boolean
+
+    ' Set by FanSystem6's Next while Ctrl is held: the calculation's debug log is then written out.
+    Public bAPITESTHACK As Boolean
 #End Region
 #Region "Constants"
     Public Const IS_BETA = False

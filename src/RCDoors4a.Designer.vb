@@ -28,7 +28,7 @@ Partial Class RCDoors4a
 	Public WithEvents lblMeasureName As System.Windows.Forms.Label
     Public WithEvents lblMeasEnerSvgs As System.Windows.Forms.Label
     Friend WithEvents SpcNavBar1 As SPCControls.SPCNavBar
-    Friend WithEvents ScaleLayout1 As VELTEZA_LayoutEngine.ScaleLayout
+    Friend WithEvents ScaleLayout1 As AESC_LayoutEngine.ScaleLayout
     'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
@@ -48,7 +48,7 @@ Partial Class RCDoors4a
         Me.DataGrid1 = New System.Windows.Forms.DataGrid
         Me.DataGridHeader1 = New SPCControls.DataGridHeader
         Me.lblMeasEnerSvgs = New System.Windows.Forms.Label
-        Me.ScaleLayout1 = New VELTEZA_LayoutEngine.ScaleLayout(Me.components)
+        Me.ScaleLayout1 = New AESC_LayoutEngine.ScaleLayout(Me.components)
         Me.SpcNavBar1 = New SPCControls.SPCNavBar
         Me.fraHeader.SuspendLayout()
         CType(Me.DataGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -247,7 +247,7 @@ Partial Class RCDoors4a
         '
         'ScaleLayout1
         '
-        Me.ScaleLayout1.DefaultScaleMode = CType(3, VELTEZA_LayoutEngine.ItemScaleMode)
+        Me.ScaleLayout1.DefaultScaleMode = CType(3, AESC_LayoutEngine.ItemScaleMode)
         Me.ScaleLayout1.IsSPCForm = True
         '
         'SpcNavBar1

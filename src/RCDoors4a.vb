@@ -137,8 +137,8 @@ Partial Friend Class RCDoors4a
 
         Call LoadData()
 
-        numSheets = SheetsPerMeasure(MeasureType.RAPID_CLOSE_DOOR, CalcMethod.METHOD_MEASURED_SAVINGS)
-        Stype = MeasureTypeIDToStr(MeasureType.RAPID_CLOSE_DOOR)
+        numSheets = SheetsPerMeasure(MeasureType.TYPE_RAPID_CLOSE_DOORS, CalcMethod.METHOD_MEASURED_SAVINGS)
+        Stype = MeasureTypeIDToStr(MeasureType.TYPE_RAPID_CLOSE_DOORS)
 
         Call SetTableStyle(DataGrid1, False)
         ' This is always sheet 5, and the total comes from the measured-savings sheet count for
