@@ -10,6 +10,8 @@ Module Startup
         Dim i As Integer
 
         InitGlobalVars()
+        ' The project opened here is one of this program's year (InitGlobalVars leaves it 0).
+        iProjectYear = c_SPC_YEAR
 
         For i = 0 To 3
             If sArgs.Length > i + 1 Then iIDs(i) = CShort(sArgs(i + 1))
