@@ -707,8 +707,8 @@ Imports System.IO
     End Function
 
     ''' <summary>
-    ''' Same aggregation as GetKWBaseline, for the proposed fans. A fan whose drive replacement is
-    ''' VSD goes through GetKW_VSD, and any other goes through GetKWProposed.
+    ''' Same aggregation as GetKWBaseline, for the proposed fans. A fan whose drive replacement
+    ''' includes a VSD goes through GetKW_VSD, and any other goes through GetKWProposed.
     ''' </summary>
     Private Function GetProposed() As Double()
         Dim KW As Double()
@@ -739,7 +739,7 @@ Imports System.IO
             For j = 0 To NumOperatingModes - 1
                 DebugMessages = "Operating Mode: " & OperatingModes(j).Description
 
-                If DriveReplacementType(i) = FanProperties.DriveReplacementTypes.VSD Then
+                If DriveReplacementType(i) = FanProperties.DriveReplacementTypes.VSD Or DriveReplacementType(i) = FanProperties.DriveReplacementTypes.VSD_AND_RUBBER_CHAIN_DRIVE Then
                     Dim iFanSystem = Me
                     Dim dKWHProp = iFanSystem.GetKW_VSD(iFanSystem.ProposedFans(i), iFanSystem.OperatingModes(j))
                     KW = dKWHProp
