@@ -64,57 +64,81 @@ Public Class GoalSeek
         Return m_dPbep * (m_Coef(4) * n ^ 3 + m_Coef(3) * n ^ 2 + m_Coef(2) * n + m_Coef(1))
     End Function
 
-    Private Function Equation(ByVal dQ As Double) As Double
+    ''' <summary>
+    ''' The efficiency curve, as a fraction of the BEP efficiency.
+    ''' </summary>
+    Private Function FanEfficiency(ByVal dQ As Double) As Double
         Dim n As Double = dQ / m_dQbep
+        Return m_Coef(8) * n ^ 3 + m_Coef(7) * n ^ 2 + m_Coef(6) * n + m_Coef(5)
+    End Function
+
+    Private Function Equation(ByVal dQ As Double) As Double
         If m_Mode = SeekModes.EST_FAN_FLOW Then
-            Return dQ * FanPressure(dQ) / (m_dEffbep * (m_Coef(8) * n ^ 3 + m_Coef(7) * n ^ 2 + m_Coef(6) * n + m_Coef(5))) - m_dTarget
+            Return dQ * FanPressure(dQ) / (m_dEffbep * FanEfficiency(dQ)) - m_dTarget
         End If
         Return FanPressure(dQ) - m_dSystemK * dQ ^ 2
     End Function
 
     ''' <summary>
     ''' Looks for a change of sign of the equation nearest the start flow dGuess, halving below it
-    ''' and doubling above it, then bisects to a relative tolerance dTolerance. Returns
-    ''' {"OK", iterations, Q} when it converges; {"NO ROOT", ...} or {"NO CONVERGENCE", ...}
-    ''' otherwise. The other arguments are not used.
+    ''' and doubling above it, and bisects each such interval to a relative tolerance dTolerance
+    ''' until one holds a flow that the fan can deliver. Returns {"OK", iterations, Q} when it
+    ''' converges; {"NO ROOT", ...} or {"NO CONVERGENCE", ...} otherwise. The other arguments are
+    ''' not used.
     ''' </summary>
     Public Function funGoalSeek(ByVal iRow As Integer, ByVal iCol As Integer, ByVal iSheet As Integer, ByVal bDebug As Boolean, ByVal dGuess As Double, ByVal dTolerance As Double, ByVal bShowProgress As Boolean) As String()
         Dim results() As String = {"NO ROOT", "0", "0"}
-        Dim dLo As Double, dHi As Double, dMid As Double
-        Dim dFLo As Double, dFHi As Double, dFMid As Double
-        Dim bFound As Boolean = False
         Dim i As Integer
 
         If m_Coef Is Nothing OrElse m_dQbep <= 0 OrElse dGuess <= 0 OrElse Double.IsNaN(dGuess) Then Return results
 
         ' Step outward from the start: [start/2^(i+1), start/2^i] below it, then
-        ' [start×2^i, start×2^(i+1)] above it, taking the first interval whose ends differ in sign.
+        ' [start×2^i, start×2^(i+1)] above it.
         For i = 0 To MAX_STEPS - 1
-            dLo = dGuess / 2 ^ (i + 1) : dHi = dGuess / 2 ^ i
-            dFLo = Equation(dLo) : dFHi = Equation(dHi)
-            If Math.Sign(dFLo) * Math.Sign(dFHi) <= 0 AndAlso Not (Double.IsNaN(dFLo) OrElse Double.IsNaN(dFHi)) Then bFound = True : Exit For
-            dLo = dGuess * 2 ^ i : dHi = dGuess * 2 ^ (i + 1)
-            dFLo = Equation(dLo) : dFHi = Equation(dHi)
-            If Math.Sign(dFLo) * Math.Sign(dFHi) <= 0 AndAlso Not (Double.IsNaN(dFLo) OrElse Double.IsNaN(dFHi)) Then bFound = True : Exit For
+            If Bisect(dGuess / 2 ^ (i + 1), dGuess / 2 ^ i, dTolerance, results) Then Exit For
+            If Bisect(dGuess * 2 ^ i, dGuess * 2 ^ (i + 1), dTolerance, results) Then Exit For
         Next
-        If Not bFound Then Return results
+        Return results
+    End Function
 
-        results(0) = "NO CONVERGENCE"
+    ''' <summary>
+    ''' Bisects [dLo, dHi] when the equation's ends differ in sign. True, with results filled, when
+    ''' it converges on a flow where the fan curve gives a positive pressure (and, for the
+    ''' estimated flow, a positive efficiency). False for a value that is not a number, for a
+    ''' change of sign across a pole of the estimated-flow equation (where the efficiency curve
+    ''' crosses zero the equation grows there instead of shrinking), and for a crossing beyond the
+    ''' fan's free delivery, where the cubics no longer describe the fan.
+    ''' </summary>
+    Private Function Bisect(ByVal dLo As Double, ByVal dHi As Double, ByVal dTolerance As Double, ByRef results() As String) As Boolean
+        Dim dFLo As Double = Equation(dLo)
+        Dim dFHi As Double = Equation(dHi)
+        Dim dBound As Double = Math.Abs(dFLo) + Math.Abs(dFHi)
+        Dim dMid As Double, dFMid As Double
+        Dim i As Integer
+
+        ' Math.Sign refuses NaN, so that test comes first.
+        If Double.IsNaN(dFLo) OrElse Double.IsNaN(dFHi) Then Return False
+        If Math.Sign(dFLo) * Math.Sign(dFHi) > 0 Then Return False
+
         For i = 1 To MAX_ITERATIONS
             dMid = (dLo + dHi) / 2
             dFMid = Equation(dMid)
+            If Double.IsNaN(dFMid) Then Return False
             If dFMid = 0 OrElse (dHi - dLo) / 2 <= dTolerance * Math.Max(1, Math.Abs(dMid)) Then
+                If Math.Abs(dFMid) > dBound OrElse FanPressure(dMid) <= 0 Then Return False
+                If m_Mode = SeekModes.EST_FAN_FLOW AndAlso FanEfficiency(dMid) <= 0 Then Return False
                 results(0) = "OK"
                 results(1) = CStr(i)
                 results(2) = CStr(dMid)
-                Exit For
+                Return True
             End If
             If Math.Sign(dFMid) = Math.Sign(dFLo) Then
                 dLo = dMid : dFLo = dFMid
             Else
-                dHi = dMid : dFHi = dFMid
+                dHi = dMid
             End If
         Next
-        Return results
+        results(0) = "NO CONVERGENCE"
+        Return False
     End Function
 End Class
