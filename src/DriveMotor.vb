@@ -29,13 +29,17 @@
 
     ''' <summary>
     ''' The efficiency as a fraction at dLoadFraction of rated load. Example: 92 % at full load
-    ''' gives 0.92 at a load of 0.8 and 0.92 × 0.92 = 0.846 at a load of 0.25.
+    ''' gives 0.92 at a load of 0.8 and 0.92 × 0.92 = 0.846 at a load of 0.25. A load of 0 or
+    ''' less is no load estimate at all, and gives the full-load efficiency: FanSystemMeasure's
+    ''' flow estimate from measured power passes 0 for a variable-speed fan, whose flow it does not
+    ''' know yet, while the motor draws that power under load.
     ''' </summary>
     Public ReadOnly Property Efficiency(ByVal dLoadFraction As Double) As Double
         Get
             Dim dFull As Double = IIf(FullLoadEfficiency > 0, FullLoadEfficiency, DEFAULT_FULL_LOAD_EFFICIENCY) / 100
             Dim i As Integer
 
+            If dLoadFraction <= 0 Then Return dFull
             If Double.IsNaN(dLoadFraction) OrElse dLoadFraction <= LOAD_POINTS(0) Then Return dFull * LOAD_FACTORS(0)
             For i = 1 To LOAD_POINTS.Length - 1
                 If dLoadFraction <= LOAD_POINTS(i) Then
