@@ -23,6 +23,29 @@ Public Class StartupTests
     End Sub
 
     <Fact>
+    Public Sub StartOpensTheNamedSheetAndEndsWithItsLastSheet()
+        ResetDatabases()
+        Dim sShown As String = ""
+        Dim CloseSheets As EventHandler = Sub(sender, e)
+                                              For Each frm As Form In New Collections.Generic.List(Of Form)(Application.OpenForms.Cast(Of Form)())
+                                                  If frm.Visible Then sShown &= frm.Name
+                                                  FormStack.GotoMainPage(frm)
+                                              Next
+                                          End Sub
+
+        AddHandler Application.Idle, CloseSheets
+        Try
+            Startup.Main(New String() {"FanSystem6", "0", "0", "0", "0"})
+        Finally
+            RemoveHandler Application.Idle, CloseSheets
+        End Try
+
+        Assert.Equal("FanSystem6", sShown)
+        Assert.Equal(0, Application.OpenForms.Count)
+        Assert.Equal(CInt(c_SPC_YEAR), CInt(iProjectYear))
+    End Sub
+
+    <Fact>
     Public Sub StartUpgradesAnOlderSpc2011AndKeepsItsRows()
         ResetDatabases()
         File.Copy(DBFile("blank2011.mdb"), DBFile("spc2011.mdb"))
