@@ -54,7 +54,12 @@ Module Utils
         frm.Text = DEFAULT_FORM_CAPTION & " - " & sTitle
         For Each sText() As String In sTexts
             Dim ctl As Control = FindControl(frm, sText(0))
-            If ctl IsNot Nothing Then ctl.Text = sText(1)
+            If ctl IsNot Nothing Then
+                Dim iRight As Integer = ctl.Right
+                ctl.Text = sText(1)
+                ' A right-aligned header label grows to the left, keeping its right edge.
+                If CType(ctl, Label).TextAlign = ContentAlignment.TopRight Then ctl.Left = iRight - ctl.Width
+            End If
         Next
     End Sub
 
