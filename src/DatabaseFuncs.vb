@@ -74,13 +74,23 @@ Module DatabaseFuncs
 
     ''' <summary>
     ''' The sheets' Save: copies the project being edited from WorkingDatabase into Conn, or into
-    ''' FinalDatabase when Conn is Nothing, replacing the rows with the same IDs there.
+    ''' FinalDatabase when Conn is Nothing, replacing the rows with the same IDs there. Tables that
+    ''' WorkingDatabase does not have (measures not in this build) are skipped.
     ''' </summary>
     Public Sub CopyFromWorkingDB(ByRef Conn As Connection)
         Dim DestConn As Connection = IIf(Conn Is Nothing, FinalDatabase, Conn)
         Dim rs As Recordset
+        Dim sTables As New Collections.Generic.List(Of String)
+
+        rs = WorkingDatabase.OpenSchema(SchemaEnum.adSchemaTables)
+        Do While Not rs.EOF
+            sTables.Add(UCase(rs.Fields("TABLE_NAME").Value))
+            rs.MoveNext()
+        Loop
+        rs.Close()
 
         For Each sTable As String In PROJECT_TABLES
+            If Not sTables.Contains(UCase(sTable)) Then Continue For
             rs = WorkingDatabase.Execute("SELECT DISTINCT ID FROM " & sTable)
             Do While Not rs.EOF
                 Import.ImpCopyTable(sTable, rs.Fields("ID").Value, WorkingDatabase, DestConn, 0, False, "", "ID", False)
