@@ -322,6 +322,8 @@ Public Class FanSystemTests
     <Fact>
     Public Sub Sheet6WithVFDShowsSavingsOnSheet9()
         StartProgram()
+        ' The program's start opens a project of its own year.
+        iProjectYear = c_SPC_YEAR
         StoreSheetMeasure()
         Dim frm As FanSystem6 = FanSystem6.DefInstance
         Dim res As FanSystem7 = Nothing
@@ -348,13 +350,7 @@ Public Class FanSystemTests
             Assert.Equal(Format(0.08 * r.SavedKWH, "$#,##0.00"), res.lblIncentive.Text)
             Assert.Contains("$0.08", res.lblIncentiveDesc.Text)
             Assert.Equal(FanProperties.ControlTypes.CENTRIFUGAL_VARIABLE_SPEED_DRIVE, LoadStored().ProposedFans(0).ControlType)
-            ' The project asks for the payback, but the project year is still InitGlobalVars' 0.
-            Assert.False(res.lblPaybackCalc.Visible)
-
-            ' With a project year from 2005 on the payback shows: the cost less the incentive over
-            ' the yearly savings at $0.15/kWh.
-            GlobalVars.iProjectYear = 2011
-            res.DoFormDisplay(1, 1, 1, MEASURE_ID)
+            ' The payback: the cost less the incentive over the yearly savings at $0.15/kWh.
             Assert.True(res.lblPaybackCalc.Visible)
             Assert.Equal(Format((3000 - 0.08 * r.SavedKWH) / (0.15 * r.SavedKWH), "0.0 years"), res.lblPaybackCalc.Text)
         Finally
