@@ -53,6 +53,7 @@ Public Class StartupTests
         cnOld.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DBFile("spc2011.mdb"))
         cnOld.Execute("UPDATE Messages SET Message='0.9.0' WHERE Code='DatabaseVersion'")
         cnOld.Execute("DELETE FROM Messages WHERE Code='Restarting'")
+        cnOld.Execute("INSERT INTO Messages VALUES (0, 'OldDefault', 'x')")
         cnOld.Execute("DROP TABLE MissingData")
         cnOld.Execute("ALTER TABLE Project DROP COLUMN ElectricRate")
         cnOld.Execute("INSERT INTO Site (ID, Name) VALUES (5, 'Old site')")
@@ -62,6 +63,8 @@ Public Class StartupTests
 
         Assert.Equal("1.0.0", LookupStringField("Message", "Messages", "Code='DatabaseVersion'", "", FinalDatabase))
         Assert.Equal("False", LookupStringField("Message", "Messages", "Code='Restarting'", "", FinalDatabase))
+        ' Jet's "DELETE * FROM" removed the old default messages (ID 4 and below).
+        Assert.Equal("", LookupStringField("Message", "Messages", "Code='OldDefault'", "", FinalDatabase))
         Assert.Equal(0, LookupIntegerField("COUNT(*)", "MissingData", "1=1", -1, FinalDatabase))
         FinalDatabase.Execute("SELECT ElectricRate FROM Project").Close()
         Assert.Equal("Old site", LookupStringField("Name", "Site", "ID=5", "", FinalDatabase))
