@@ -49,7 +49,7 @@ Public Module ADOXWrapper
     ''' </summary>
     Private Function ColumnType(ByVal iType As DataTypeEnum) As String
         Select Case iType
-            Case DataTypeEnum.adInteger, DataTypeEnum.adBoolean
+            Case DataTypeEnum.adInteger
                 ColumnType = "INTEGER"
             Case DataTypeEnum.adDouble
                 ColumnType = "DOUBLE"

@@ -12,15 +12,11 @@ Imports Mono.Data.Sqlite
 Namespace ADODB
 
     Public Enum CursorTypeEnum
-        adOpenForwardOnly = 0
-        adOpenKeyset = 1
         adOpenDynamic = 2
-        adOpenStatic = 3
     End Enum
 
     Public Enum LockTypeEnum
         adLockReadOnly = 1
-        adLockPessimistic = 2
         adLockOptimistic = 3
     End Enum
 
@@ -32,8 +28,6 @@ Namespace ADODB
     Public Enum DataTypeEnum
         adInteger = 3
         adDouble = 5
-        adDate = 7
-        adBoolean = 11
         adVarWChar = 202
     End Enum
 

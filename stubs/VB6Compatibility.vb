@@ -29,12 +29,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             Container.Add(Me)
         End Sub
 
-        Default Public ReadOnly Property Item(ByVal Index As Short) As Label
-            Get
-                Return m_Labels(Index)
-            End Get
-        End Property
-
         Public Sub SetIndex(ByVal o As Label, ByVal Index As Short)
             m_Labels(Index) = o
         End Sub
