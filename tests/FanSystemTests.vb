@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The fan-system measure: its storage, its calculation and its sheets 6, FanSystem2 (the fan
 ''' details) and 9 (FanSystem7), driven as a person would through their handlers.
@@ -74,13 +72,6 @@ Public Class FanSystemTests
         StoreMeasure(m)
         Return m
     End Function
-
-    ''' <summary>
-    ''' Runs a private handler of a sheet, as its button would.
-    ''' </summary>
-    Private Sub Click(ByVal frm As Form, ByVal sHandler As String)
-        frm.GetType().GetMethod(sHandler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
-    End Sub
 
     ''' <summary>
     ''' Closes each sheet still open, with the pages pushed behind it.

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports SPC2011.RCDoorsMeasure
 
 ''' <summary>
@@ -90,13 +89,6 @@ Public Class RCDoorsTests
         Next
         Return dSum
     End Function
-
-    ''' <summary>
-    ''' Runs a sheet's private event handler, as its nav bar button would.
-    ''' </summary>
-    Private Sub Click(ByVal frm As Form, ByVal sHandler As String)
-        frm.GetType().GetMethod(sHandler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, New Object() {frm, EventArgs.Empty})
-    End Sub
 
     <Fact>
     Public Sub MeasureSavedThenLoadedIsTheSame()

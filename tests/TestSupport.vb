@@ -26,6 +26,13 @@ Module TestSupport
     End Sub
 
     ''' <summary>
+    ''' Runs a sheet's private event handler, as its nav bar button would.
+    ''' </summary>
+    Public Sub Click(ByVal frm As Form, ByVal sHandler As String)
+        frm.GetType().GetMethod(sHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
     ''' Fresh databases, then the program's own start-up.
     ''' </summary>
     Public Sub StartProgram()
