@@ -16,7 +16,7 @@ Module Startup
         For i = 0 To 3
             If sArgs.Length > i + 1 Then iIDs(i) = CShort(sArgs(i + 1))
         Next
-        Select Case IIf(sArgs.Length > 0, sArgs(0), "")
+        Select Case If(sArgs.Length > 0, sArgs(0), "")
             Case "FanSystem6"
                 FanSystem6.DefInstance.DoFormDisplay(iIDs(0), iIDs(1), iIDs(2), iIDs(3))
             Case "FanSystem7"

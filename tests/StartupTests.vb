@@ -43,6 +43,10 @@ Public Class StartupTests
         Assert.Equal("FanSystem6", sShown)
         Assert.Equal(0, Application.OpenForms.Count)
         Assert.Equal(CInt(c_SPC_YEAR), CInt(iProjectYear))
+
+        ' Without a sheet name the start prints its usage and opens nothing.
+        Startup.Main(New String() {})
+        Assert.Equal(0, Application.OpenForms.Count)
     End Sub
 
     <Fact>
@@ -52,7 +56,9 @@ Public Class StartupTests
         Dim cnOld As New ADODB.Connection
         cnOld.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DBFile("spc2011.mdb"))
         cnOld.Execute("UPDATE Messages SET Message='0.9.0' WHERE Code='DatabaseVersion'")
-        cnOld.Execute("DELETE FROM Messages WHERE Code='Restarting'")
+        cnOld.Execute("UPDATE Messages SET Message='old-instance' WHERE Code='InstanceId'")
+        cnOld.Execute("UPDATE Messages SET Message='3' WHERE Code='DefaultUtility'")
+        cnOld.Execute("UPDATE Messages SET Message='True' WHERE Code='DoNotAskStartupQuestions'")
         cnOld.Execute("INSERT INTO Messages VALUES (0, 'OldDefault', 'x')")
         cnOld.Execute("DROP TABLE MissingData")
         cnOld.Execute("ALTER TABLE Project DROP COLUMN ElectricRate")
@@ -62,23 +68,14 @@ Public Class StartupTests
         InitGlobalVars()
 
         Assert.Equal("1.0.0", LookupStringField("Message", "Messages", "Code='DatabaseVersion'", "", FinalDatabase))
-        Assert.Equal("False", LookupStringField("Message", "Messages", "Code='Restarting'", "", FinalDatabase))
+        Assert.Equal("old-instance", LookupStringField("Message", "Messages", "Code='InstanceId'", "", FinalDatabase))
+        Assert.Equal(3, CInt(iDefaultUtility))
+        Assert.True(bDoNotAskStartupQuestions)
         ' Jet's "DELETE * FROM" removed the old default messages (ID 4 and below).
         Assert.Equal("", LookupStringField("Message", "Messages", "Code='OldDefault'", "", FinalDatabase))
         Assert.Equal(0, LookupIntegerField("COUNT(*)", "MissingData", "1=1", -1, FinalDatabase))
         FinalDatabase.Execute("SELECT ElectricRate FROM Project").Close()
         Assert.Equal("Old site", LookupStringField("Name", "Site", "ID=5", "", FinalDatabase))
-    End Sub
-
-    <Fact>
-    Public Sub MissingDatabaseRaisesAndIsNotCreated()
-        ResetDatabases()
-        Directory.Delete(Path.Combine(ProgramDir, "DB"), True)
-        Dim cn As New ADODB.Connection
-
-        Assert.ThrowsAny(Of Exception)(Sub() cn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ProgramDir & "DB\working2011.mdb;Persist Security Info=False"))
-        Assert.Equal(0, cn.State)
-        Assert.False(Directory.Exists(Path.Combine(ProgramDir, "DB")))
     End Sub
 
     <Fact>

@@ -2,16 +2,18 @@
 -- program makes spc2011.mdb from blank2011.mdb). Numbers default to 0, since the code reads them
 -- with CDbl and CInt, which refuse NULL.
 
--- GlobalVars' settings. Rows 1 to 4 are the default messages that an upgrade replaces.
+-- GlobalVars' messages and settings. Rows 1 to 4 are the default messages that an upgrade
+-- replaces; an upgrade copies the template's rows by ID. The InstanceId and the settings that
+-- SaveGlobalVars writes have no ID, so an upgrade neither deletes nor replaces them.
 CREATE TABLE Messages (ID INTEGER, Code TEXT, Message TEXT);
 INSERT INTO Messages VALUES (1, 'DatabaseVersion', '1.0.0');
-INSERT INTO Messages VALUES (2, 'InstanceId', '');
-INSERT INTO Messages VALUES (3, 'DefaultUtility', '0');
-INSERT INTO Messages VALUES (4, 'DefaultProgramType', '0');
-INSERT INTO Messages VALUES (5, 'DefaultIncentiveProgram', '0');
-INSERT INTO Messages VALUES (6, 'ScreenPlacement', '');
-INSERT INTO Messages VALUES (7, 'DoNotAskStartupQuestions', 'False');
-INSERT INTO Messages VALUES (8, 'Restarting', 'False');
+INSERT INTO Messages VALUES (NULL, 'InstanceId', '');
+INSERT INTO Messages VALUES (NULL, 'DefaultUtility', '0');
+INSERT INTO Messages VALUES (NULL, 'DefaultProgramType', '0');
+INSERT INTO Messages VALUES (NULL, 'DefaultIncentiveProgram', '0');
+INSERT INTO Messages VALUES (NULL, 'ScreenPlacement', '');
+INSERT INTO Messages VALUES (NULL, 'DoNotAskStartupQuestions', 'False');
+INSERT INTO Messages VALUES (NULL, 'Restarting', 'False');
 
 CREATE TABLE Project (ID INTEGER, SponsorID INTEGER DEFAULT 0, Name TEXT DEFAULT '',
   IncludePaybackCalc INTEGER DEFAULT 0, ElectricRate DOUBLE DEFAULT 0);
