@@ -505,8 +505,8 @@ Public Module CalcResults
                     ' Adds the early-retirement share back to reverse the subtraction in
                     ' LoadMeasureResults. This keeps a load followed by a save from shrinking the
                     ' stored totals. The sum is floored at zero.
-                    objRS.Fields("SavedKWh").Value = Math.Max(0, SavedKWH + m_EarlyRetirementKWH)
-                    objRS.Fields("SavedTherm").Value = Math.Max(0, SavedTherms + m_EarlyRetirementTherms)
+                    objRS.Fields("SavedKWh").Value = Math.Max(0, m_SavedKWH + m_EarlyRetirementKWH)
+                    objRS.Fields("SavedTherm").Value = Math.Max(0, m_SavedTherms + m_EarlyRetirementTherms)
 
                     'Referencing global variables summer 2014!
                     objRS.Fields("Incentive").Value = IIf(bBELRAVELSuper And iDefaultUtility = Utility.BELRAVEL, 0, Math.Max(0, m_Incentive + m_EarlyRetirementBonus))

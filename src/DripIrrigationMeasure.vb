@@ -113,7 +113,10 @@ Public Class DripIrrigationMeasure
         sql = "SELECT * FROM DripIrrigationMeasure WHERE ID =" & iID
         rs.Open(sql, WorkingDatabase, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         ' With no matching row, m_Site keeps its current values.
-        If rs.EOF Then Exit Sub
+        If rs.EOF Then
+            rs.Close()
+            Exit Sub
+        End If
 
         With m_Site
             .Manufacturer = Trim(rs.Fields("Manufacturer").Value)
@@ -561,7 +564,7 @@ Public Class DripIrrigationMeasure
         ZoneID = m_Site.ETZone
 
         ' get rainfall
-        iMonthlyEto = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(2) & " AND ZoneID=" & CStr(ZoneID), 0, Nothing)
+        iMonthlyEto = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(4) & " AND ZoneID=" & CStr(ZoneID), 0, Nothing)
 
         ' The divisor follows dCurDate's month through Month2Days, which returns 0 for a month
         ' outside 1 to 12.
@@ -691,7 +694,9 @@ Public Class DripIrrigationMeasure
     Private Function Month2Days(ByVal iMonth As Short) As Short
 
         Select Case iMonth
-            Case 2, 4, 6, 9, 11
+            Case 2
+                Month2Days = 28
+            Case 4, 6, 9, 11
                 Month2Days = 30
             Case 1, 3, 5, 7, 8, 10, 12
                 Month2Days = 31

@@ -328,10 +328,10 @@ Friend Class FanSystem6
         ' replacement types from it.
         ControlsToObject()
 
-        bNeedsDAF = False
-        bNeedsBD = False
-        bNeedsVFD = False
         For iLoop = 0 To _MeasureInfo.NumFans - 1
+            bNeedsDAF = False
+            bNeedsBD = False
+            bNeedsVFD = False
             dFanRepl = _MeasureInfo.FanReplacementType(iLoop)
 
             If _MeasureInfo.ProposedFans(iLoop) Is Nothing Then
@@ -458,13 +458,13 @@ Friend Class FanSystem6
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SpcNavBar1.FinishClicked
     End Sub
 
-    Private Sub txtFullLoadEfficiency_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtFullLoadEfficiency.TextChanged
-		' Reformats on every edit, so "1234.567" becomes "1,234.57". Setting Text raises
-		' TextChanged again, but the formatted text formats to itself, so the repeat stops there.
+    Private Sub txtFullLoadEfficiency_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtFullLoadEfficiency.Leave
+		' Reformats when the box loses focus, so "1234.567" becomes "1,234.57"; while typing, the
+		' text stays as typed.
 		If Trim(txtFullLoadEfficiency.Text) <> vbNullString Then txtFullLoadEfficiency.Text = Format(SafeCDbl(txtFullLoadEfficiency.Text), "#,##0.##")
 	End Sub
 
-    Private Sub txtMinOperatingSpeed_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMinOperatingSpeed.TextChanged
+    Private Sub txtMinOperatingSpeed_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMinOperatingSpeed.Leave
 		If Trim(txtMinOperatingSpeed.Text) <> vbNullString Then txtMinOperatingSpeed.Text = Format(SafeCDbl(txtMinOperatingSpeed.Text), "#,##0.##")
 	End Sub
 #End Region

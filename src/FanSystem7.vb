@@ -193,7 +193,7 @@ bSimplePayback = LookupIntegerField("IncludePaybackCalc", "Project", "ID=" & CSt
             Dim PaybackResults As Double
             ' fElectricRate is only set in DoFormDisplay. This branch runs only when DoFormDisplay
             ' has also set bSimplePayback.
-            PaybackResults = Utils.CalculateSimplePayback(getMeasureCost(iCurMeasureID), SavingsRes.Incentive, SavingsRes.SavedKWH * fElectricRate, MeasureType.TYPE_AIR_COMP, CalcMethod.METHOD_MEASURED_SAVINGS)
+            PaybackResults = Utils.CalculateSimplePayback(getMeasureCost(iCurMeasureID), SavingsRes.Incentive, SavingsRes.SavedKWH * fElectricRate, MeasureType.TYPE_FAN_SYSTEM, CalcMethod.METHOD_MEASURED_SAVINGS)
             lblPaybackCalc.Text = Format(PaybackResults, "0.0 years")
         End If
 

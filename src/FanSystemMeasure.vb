@@ -408,6 +408,7 @@ Imports System.IO
         sSQL = "SELECT * FROM FanSystemMeasure WHERE ID=" & CStr(ID)
         rs = Conn.Execute(sSQL)
         If rs.EOF Then
+            rs.Close()
             Exit Sub
         End If
         _Name = SafeCStr(rs.Fields("Name"))
@@ -435,6 +436,7 @@ Imports System.IO
         _FanReplacementType(0) = CType(SafeCInt(rs.Fields("FanReplacementType1")), FanProperties.FanReplacementTypes)
         _DriveReplacementType(0) = CType(SafeCInt(rs.Fields("DriveReplacementType1")), FanProperties.DriveReplacementTypes)
         _ReportMessages = SafeCStr(rs.Fields("ReportMessages"))
+        rs.Close()
 
         x = 0
         ' ReDim without Preserve drops any fans already held.
@@ -788,7 +790,8 @@ Imports System.IO
 
     ''' <summary>
     ''' Computes kW, kWh and hours for one variable-speed proposed fan in one mode, returned as {kW,
-    ''' kWh, hours}. Returns all zeros early when power data could not be turned into a flow.
+    ''' kWh, hours}. Returns all zeros early when power data could not be turned into a flow, or
+    ''' when the goal seek finds no full-speed flow for the VSD.
     ''' </summary>
     Private Function GetKW_VSD(ByRef fan As FanProperties, ByRef operatingMode As OperatingMode) As Double()
         '**********************************************************************
@@ -804,12 +807,12 @@ Imports System.IO
 
         DebugMessages = "Calculating kW for VFD"
 
-        ' Power data is first turned into a flow and written back to the mode's EstOperatingData,
-        ' which the Qop line and SolveForVSD then read. ABORT_GOALSEEK is never reset here, so
-        ' after one failed solve every later call in POWER mode returns zeros until
-        ' IniatializeMeasure runs.
+        ' Power data is first turned into a flow on the existing fan's curve, where the kW was
+        ' measured, and written back to the mode's EstOperatingData, which the Qop line and
+        ' SolveForVSD then read. ABORT_GOALSEEK is never reset here, so after one failed solve
+        ' every later call returns zeros until IniatializeMeasure runs.
         If Me.DataType = DataTypes.POWER Then
-            operatingMode.EstOperatingData = GetFlowFromKW(fan, operatingMode)
+            operatingMode.EstOperatingData = GetFlowFromKW(_BaselineFans(Array.IndexOf(_ProposedFans, fan)), operatingMode)
             DebugMessages = "Estimated Flow= " & CStr(operatingMode.EstOperatingData)
             If ABORT_GOALSEEK Then
                 Return results
@@ -830,6 +833,7 @@ Imports System.IO
         '*******************************************************************
         'After solving for new VFD Speed, SL
         Dim Q1 As Double = SolveForVSD(fan, operatingMode)
+        If ABORT_GOALSEEK Then Return results
 
         n = Q1 / Qbep
         DebugMessages = "Q1=   " & Q1
@@ -992,7 +996,7 @@ Imports System.IO
         Dim rho As Double
 
         If Me.DataType = DataTypes.POWER Then
-            operatingMode.EstOperatingData = GetFlowFromKW(fan, operatingMode)
+            operatingMode.EstOperatingData = GetFlowFromKW(_BaselineFans(Array.IndexOf(_ProposedFans, fan)), operatingMode)
             DebugMessages = "Estimated Flow= " & CStr(operatingMode.EstOperatingData)
         End If
 
@@ -1030,9 +1034,9 @@ Imports System.IO
 
         '211005 correction for improved estimating for inlet vanes
         If fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_INLET_VANES Then
-            ' Inlet-vane factor: a cubic in AvgOperatingData / DesignMaxFlow, multiplied onto the
+            ' Inlet-vane factor: a cubic in the mode's flow over DesignMaxFlow, multiplied onto the
             ' computed kW. A ratio of 1 gives about 1.005, and 0.5 gives about 0.444.
-            Dim qn As Double = operatingMode.AvgOperatingData / DesignMaxFlow
+            Dim qn As Double = IIf(DataType = DataTypes.FLOW, operatingMode.AvgOperatingData, operatingMode.EstOperatingData) / DesignMaxFlow
             DebugMessages = "Qop/Qmax= " & qn
             Dim kWF As Double = 0.3648 * (qn ^ 3) + 0.2946 * (qn ^ 2) + 0.041643 * qn + 0.3037
             DebugMessages = "%FLkW= " & kWF
@@ -1044,7 +1048,7 @@ Imports System.IO
         If fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_ON_OFF Or fan.ControlType = FanProperties.ControlTypes.AXIAL_ON_OFF Then
             ' Add hours corresponding to output from *every* replacement fan at rated flowrate (Qop)
             Dim HO As Double
-            HO = (operatingMode.HoursPerYear * operatingMode.AvgOperatingData) / GetFanFlow(fan, operatingMode)
+            HO = (operatingMode.HoursPerYear * IIf(DataType = DataTypes.FLOW, operatingMode.AvgOperatingData, operatingMode.EstOperatingData)) / GetFanFlow(fan, operatingMode)
             results(2) = HO
         Else
             results(2) = operatingMode.HoursPerYear
@@ -1096,9 +1100,9 @@ Imports System.IO
         End If
 
         '211005 correction for improved estimating for inlet vanes
-        If fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_INLET_VANES Then
-            ' Same inlet-vane factor as in GetKWProposed; in POWER mode it also multiplies the
-            ' measured kW.
+        If fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_INLET_VANES And Me.DataType = DataTypes.FLOW Then
+            ' Same inlet-vane factor as in GetKWProposed; measured kW (POWER data) already holds
+            ' it.
             Dim qn As Double = operatingMode.AvgOperatingData / DesignMaxFlow
             DebugMessages = "Qop/Qmax= " & qn
             Dim kWF As Double = 0.3648 * (qn ^ 3) + 0.2946 * (qn ^ 2) + 0.041643 * qn + 0.3037
@@ -1291,9 +1295,9 @@ Imports System.IO
 
 
     ''' <summary>
-    ''' Outlet dampers take the mode's data as the flow. On/off and inlet vanes solve for it with a
-    ''' goal seek, which reruns on every call, since GetPressure_op and GetEfficiency_op each call
-    ''' this again. Any other control type returns 0.
+    ''' Outlet dampers take the mode's flow (with POWER data, its estimate). On/off and inlet vanes
+    ''' solve for it with a goal seek, which reruns on every call, since GetPressure_op and
+    ''' GetEfficiency_op each call this again. Any other control type returns 0.
     ''' </summary>
     Private Function GetFanFlow(ByRef Fan As FanProperties, ByRef operatingMode As OperatingMode) As Double
         'Gets the volumetric flowrate (m3/min) of a fan at its operating conditions (ACFM).
@@ -1301,7 +1305,7 @@ Imports System.IO
         If Fan.ControlType = FanProperties.ControlTypes.AXIAL_OUTLET_DAMPERS Or Fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_OUTLET_DAMPERS Then
             '****************************************************************************************
             'Baseline is outlet damper control or Proposed is outlet damper control or upgrade
-            GetFanFlow = operatingMode.AvgOperatingData
+            GetFanFlow = IIf(DataType = DataTypes.FLOW, operatingMode.AvgOperatingData, operatingMode.EstOperatingData)
         ElseIf Fan.ControlType = FanProperties.ControlTypes.AXIAL_ON_OFF Or Fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_ON_OFF Or _
             Fan.ControlType = FanProperties.ControlTypes.CENTRIFUGAL_INLET_VANES Then
             '****************************************************************************************

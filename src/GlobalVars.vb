@@ -723,7 +723,7 @@ Module GlobalVars
         End If
         ' A path beginning with ".\" is taken relative to the program folder.
         If VB.Left(sDocDir, 2) = ".\" Then
-            sDocDir = Replace(sDocDir, ".", CurDir)
+            sDocDir = Replace(sDocDir, ".", CurDir, 1, 1)
         End If
         ' All paths built from sDocDir below rely on this trailing backslash.
         If VB.Right(sDocDir, 1) <> "\" Then

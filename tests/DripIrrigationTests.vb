@@ -219,6 +219,27 @@ Public Class DripIrrigationTests
     End Sub
 
     ''' <summary>
+    ''' A fault of Month2Days: February had 30 days, so its 28 days took in 28/30 of an inch more
+    ''' of rain, where March takes in all of it.
+    ''' </summary>
+    <Fact>
+    Public Sub AMonthsRainCountsWholeInFebruaryAsInMarch()
+        StartProgram()
+        Dim crop As DripIrrigationMeasure.CropInfo = NewCrop(DripIrrigationMeasure.CropTypes.FIELD_ROW, 1, 40, #1/1/2011#, #11/26/2011#, 3, 2)
+        Dim dblBase As Double = CalcMeasure(NewSite(), crop).dBaselineKWH
+        Dim dblFeb As Double
+        Dim dblMar As Double
+
+        ExecuteParams(WorkingDatabase, "UPDATE DripEToReferenceRainfallDef SET February = February + 1 WHERE EToID = 4 AND ZoneID = 12")
+        dblFeb = CalcMeasure(NewSite(), crop).dBaselineKWH
+        ExecuteParams(WorkingDatabase, "UPDATE DripEToReferenceRainfallDef SET February = February - 1, March = March + 1 WHERE EToID = 4 AND ZoneID = 12")
+        dblMar = CalcMeasure(NewSite(), crop).dBaselineKWH
+
+        Assert.True(dblBase - dblMar > 100)
+        Assert.Equal(dblBase - dblMar, dblBase - dblFeb, 2.0)
+    End Sub
+
+    ''' <summary>
     ''' Sprinkler (1) adds 42.7 ft whatever the site's pressure, drip (2) the site's pressure and
     ''' furrow (3) nothing; with equal heads the kWh differ only by the methods' efficiencies.
     ''' </summary>

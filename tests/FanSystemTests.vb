@@ -206,6 +206,40 @@ Public Class FanSystemTests
         Assert.True(r.ProposedKW < r.BaselineKW)
     End Sub
 
+    ''' <summary>
+    ''' Faults of FanSystemMeasure with POWER data: the flow was estimated on the new fan's curve,
+    ''' the measured kW was taken for a flow by the outlet dampers and the on/off hours, and the
+    ''' inlet-vane factor scaled the measured kW.
+    ''' </summary>
+    <Fact>
+    Public Sub PowerDataFixedSpeedFansRunAtTheEstimatedFlow()
+        StartProgram()
+        Dim m As FanSystemMeasure = MakeMeasure()
+        m.NumOperatingModes = 1
+        SetMode(m.OperatingModes(0), "Day", 9000, 3000)
+        m.FanReplacementType(0) = FanProperties.FanReplacementTypes.FAN_ONLY
+        m.ProposedFans(0) = CType(m.BaselineFans(0).Clone, FanProperties)
+        m.ProposedFans(0).Efficiency = 82
+        Dim rFlow As CalcResults.CALC_RESULTS2 = m.CalculateResults()
+        Dim dKW As Double = rFlow.BaselineKWH / 3000
+        m.DataType = FanSystemMeasure.DataTypes.POWER
+        m.OperatingModes(0).AvgOperatingData = dKW
+
+        Dim r As CalcResults.CALC_RESULTS2 = m.CalculateResults()
+
+        ' The existing fan's flow that draws the measured kW, and the new fan on dampers at it.
+        Assert.Equal(Math.Round(dKW, 1), r.BaselineKW)
+        Assert.InRange(m.OperatingModes(0).EstOperatingData, 8910, 9090)
+        Assert.InRange(r.ProposedKW / rFlow.ProposedKW, 0.98, 1.02)
+
+        m.BaselineFans(0).ControlType = FanProperties.ControlTypes.CENTRIFUGAL_INLET_VANES
+        m.ProposedFans(0).ControlType = FanProperties.ControlTypes.CENTRIFUGAL_ON_OFF
+        r = m.CalculateResults()
+        Assert.Equal(Math.Round(dKW, 1), r.BaselineKW)
+        ' The on/off fan gives 10,000 cfm, for the estimated flow's share of the hours.
+        Assert.InRange(r.ProposedHourMod, Math.Round(3000 * m.OperatingModes(0).EstOperatingData / 10000) - 1, Math.Round(3000 * m.OperatingModes(0).EstOperatingData / 10000) + 1)
+    End Sub
+
     <Fact>
     Public Sub OnOffFanRunsAtTheSystemFlowForPartOfTheHours()
         StartProgram()
@@ -274,10 +308,11 @@ Public Class FanSystemTests
     ''' <summary>
     ''' A fault the goal seek had: NaN from a fan type without curve coefficients (all zero) threw
     ''' from Math.Sign, and a power above what the fan can draw gave a flow beyond its free
-    ''' delivery, where the cubics mean nothing.
+    ''' delivery, where the cubics mean nothing. A fault of GetKW_VSD: it went on with no flow.
     ''' </summary>
     <Fact>
     Public Sub GoalSeekFindsNoFlowTheFanCannotGive()
+        StartProgram()
         Dim gs As New GoalSeek
         Dim dAirfoil() As Double = {0, 1.1475, 0.4383, -0.4272, -0.1586, 0.2889, 0.4252, 1.2828, -0.9969, 0}
 
@@ -289,6 +324,15 @@ Public Class FanSystemTests
         Assert.NotEqual("OK", gs.funGoalSeek(0, 0, 0, False, 10000, 0.000001, False)(0))
         gs.SetEstFanFlowConstants(dAirfoil, 4, 10000, 0.8, 0.9 * 10000 * 4 / 0.8)
         Assert.InRange(CDbl(gs.funGoalSeek(0, 0, 0, False, 10000, 0.000001, False)(2)), 3000, 9000)
+
+        ' An exhaust system designed for 2.5 times the fan's flow, where the fan has no pressure
+        ' left: the VSD finds no flow, and the measure stops with the goal seek's message.
+        Dim m As FanSystemMeasure = MakeMeasure()
+        ProposeVSD(m)
+        m.Exhaust = True
+        m.DesignMaxFlow = 25000
+        Assert.Equal(0.0, m.CalculateResults().ProposedKWH)
+        Assert.True(m.ABORT_GOALSEEK)
     End Sub
 
     ''' <summary>
@@ -321,6 +365,11 @@ Public Class FanSystemTests
         Try
             frm.DoFormDisplay(1, 1, 1, MEASURE_ID)
             frm.cbxVFDReplacement.Checked = True
+            ' Typed a key at a time, a decimal point stays in the box.
+            For Each c As Char In "96.5"
+                frm.txtFullLoadEfficiency.Text &= c
+            Next
+            Assert.Equal("96.5", frm.txtFullLoadEfficiency.Text)
             frm.txtFullLoadEfficiency.Text = "97"
             frm.txtMinOperatingSpeed.Text = "50"
             Assert.Equal("97.0% (Typical)", frm.lblFullLoadEfficiency.Text)

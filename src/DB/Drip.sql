@@ -36,7 +36,7 @@ INSERT INTO DripCropEfficiency VALUES (5, 9.8, 34.1, 70.7, 0.30, 0.85, 0.45);
 
 -- Monthly figures of each ETo zone (ZoneID, the zones of the CIMIS Reference Evapotranspiration
 -- Zones map, California DWR 1999), by EToID: 1 reference ETo in inches a day, the map's monthly
--- average inches divided by the days of the month (February 28); 2 rainfall in inches a month, the
+-- average inches divided by the days of the month (February 28); 4 rainfall in inches a month, the
 -- NOAA 1981-2010 U.S. Climate Normals of a city of the zone (zone 12 east side San Joaquin Valley:
 -- Fresno; 15 southern San Joaquin Valley: Bakersfield; 18 Imperial Valley: El Centro); 5 to 8 the
 -- share of rain that runs off soil types 1 to 4, taken as NRCS hydrologic soil groups A to D. The
@@ -49,19 +49,19 @@ CREATE TABLE DripEToReferenceRainfallDef (EToID INTEGER, ZoneID INTEGER,
   August DOUBLE DEFAULT 0, September DOUBLE DEFAULT 0, October DOUBLE DEFAULT 0,
   November DOUBLE DEFAULT 0, December DOUBLE DEFAULT 0);
 INSERT INTO DripEToReferenceRainfallDef VALUES (1, 12, 0.04, 0.07, 0.11, 0.17, 0.22, 0.26, 0.26, 0.23, 0.18, 0.12, 0.06, 0.03);
-INSERT INTO DripEToReferenceRainfallDef VALUES (2, 12, 2.19, 2.05, 1.99, 0.97, 0.39, 0.23, 0.01, 0.01, 0.16, 0.62, 1.07, 1.80);
+INSERT INTO DripEToReferenceRainfallDef VALUES (4, 12, 2.19, 2.05, 1.99, 0.97, 0.39, 0.23, 0.01, 0.01, 0.16, 0.62, 1.07, 1.80);
 INSERT INTO DripEToReferenceRainfallDef VALUES (5, 12, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00);
 INSERT INTO DripEToReferenceRainfallDef VALUES (6, 12, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06);
 INSERT INTO DripEToReferenceRainfallDef VALUES (7, 12, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17);
 INSERT INTO DripEToReferenceRainfallDef VALUES (8, 12, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28);
 INSERT INTO DripEToReferenceRainfallDef VALUES (1, 15, 0.04, 0.08, 0.12, 0.19, 0.24, 0.27, 0.28, 0.25, 0.19, 0.13, 0.07, 0.04);
-INSERT INTO DripEToReferenceRainfallDef VALUES (2, 15, 1.18, 1.27, 1.16, 0.62, 0.21, 0.08, 0.01, 0.02, 0.07, 0.34, 0.64, 0.84);
+INSERT INTO DripEToReferenceRainfallDef VALUES (4, 15, 1.18, 1.27, 1.16, 0.62, 0.21, 0.08, 0.01, 0.02, 0.07, 0.34, 0.64, 0.84);
 INSERT INTO DripEToReferenceRainfallDef VALUES (5, 15, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00);
 INSERT INTO DripEToReferenceRainfallDef VALUES (6, 15, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06);
 INSERT INTO DripEToReferenceRainfallDef VALUES (7, 15, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17);
 INSERT INTO DripEToReferenceRainfallDef VALUES (8, 15, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28, 0.28);
 INSERT INTO DripEToReferenceRainfallDef VALUES (1, 18, 0.08, 0.12, 0.17, 0.23, 0.28, 0.32, 0.31, 0.28, 0.23, 0.16, 0.10, 0.07);
-INSERT INTO DripEToReferenceRainfallDef VALUES (2, 18, 0.43, 0.38, 0.30, 0.06, 0.02, 0.01, 0.09, 0.33, 0.26, 0.24, 0.17, 0.39);
+INSERT INTO DripEToReferenceRainfallDef VALUES (4, 18, 0.43, 0.38, 0.30, 0.06, 0.02, 0.01, 0.09, 0.33, 0.26, 0.24, 0.17, 0.39);
 INSERT INTO DripEToReferenceRainfallDef VALUES (5, 18, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00, 0.00);
 INSERT INTO DripEToReferenceRainfallDef VALUES (6, 18, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06, 0.06);
 INSERT INTO DripEToReferenceRainfallDef VALUES (7, 18, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17, 0.17);
