@@ -57,7 +57,7 @@ Imports System.IO
     Private _DebugMessages As String
 
     ''' <summary>
-    ''' In this class the calculation only sets these flags to True, and only IniatializeMeasure
+    ''' In this class the calculation only sets these flags to True, and only InitializeMeasure
     ''' clears them.
     ''' </summary>
     Public ABORT_GOALSEEK As Boolean = False
@@ -67,7 +67,7 @@ Imports System.IO
 
     ''' <summary>
     ''' This field is not serialized, so a deserialized measure has no results object until
-    ''' IniatializeMeasure runs.
+    ''' InitializeMeasure runs.
     ''' </summary>
     <NonSerialized()> Public _results As CalcResults.CALC_RESULTS
 
@@ -334,7 +334,7 @@ Imports System.IO
     Public Event ReportMessagesChanged As EventHandler
     ''' <summary>
     ''' Assigning appends rather than replaces. The first message gets a "- " prefix and later ones
-    ''' get a CRLF plus "- ". Clearing must go through the field, as IniatializeMeasure does. A
+    ''' get a CRLF plus "- ". Clearing must go through the field, as InitializeMeasure does. A
     ''' Nothing field compares equal to "" in Visual Basic, so the first message after construction
     ''' gets no leading line break.
     ''' </summary>
@@ -527,7 +527,7 @@ Imports System.IO
     ''' Must run before every calculation, because the report and debug logs only append and the
     ''' abort flags are only ever set. CalculateResults calls it first.
     ''' </summary>
-    Public Sub IniatializeMeasure()
+    Public Sub InitializeMeasure()
         _results = New CalcResults.CALC_RESULTS()
         _ReportMessages = ""
         _DebugMessages = ""
@@ -547,7 +547,7 @@ Imports System.IO
         '*****************************************************************************
         Dim results As CalcResults.CALC_RESULTS2
 
-        IniatializeMeasure()
+        InitializeMeasure()
         DebugMessages = ""
         DebugMessages = "*****************************************************************"
         DebugMessages = "* Baseline Fan"
@@ -645,10 +645,8 @@ Imports System.IO
 
 
         zoneID = "PrimDates" & CStr(GlobalVars.iProjectYear)
-        Dim sCityName = Me.LocationCity
-        Dim iZone As Int16 = DatabaseFuncs.LookupWeatherIDZone(sCityName) + 1
-        Dim iFanSys = Me
-        startDate = iFanSys.getStartDate(iZone)
+        Dim iZone As Int16 = DatabaseFuncs.LookupWeatherIDZone(Me.LocationCity) + 1
+        startDate = getStartDate(iZone)
 
         ' These are month indexes 0 to 11 for the start date and for two days later. They differ
         ' only when the start falls in the last two days of a month; for example, Jan 30 gives 0
@@ -663,9 +661,7 @@ Imports System.IO
             For j = 0 To NumOperatingModes - 1
                 DebugMessages = "Operating Mode: " & OperatingModes(j).Description
 
-                Dim iFanSystem = Me
-                Dim dKWHBaseline = iFanSystem.GetKWBaseline(iFanSystem.BaselineFans(i), iFanSystem.OperatingModes(j))
-                KWBaseline = dKWHBaseline
+                KWBaseline = GetKWBaseline(BaselineFans(i), OperatingModes(j))
 
                 ' Only on-peak modes count. With DAILY input a mode counts only if its profile
                 ' value for the start month is at least 1, and its hours and kWh use the mean of
@@ -719,17 +715,15 @@ Imports System.IO
         Dim KWHBaselineOffPeak As Double, KWHBaselineOnPeak As Double
         Dim HOURSOffPeak As Double, HOURSOnPeak As Double
         Dim KWOffPeakFan As Double, KWOnPeakFan As Double, i As Integer
-        Dim KWProptoned(2) As Double
+        Dim KWProposed(2) As Double
         Dim startHour As Double, endHour As Double
         Dim startDemandHours As Integer, endDemandHours As Integer
         Dim startDate As Date, zoneID As String
 
 
         zoneID = "PrimDates" & CStr(GlobalVars.iProjectYear)
-        Dim sCityName = Me.LocationCity
-        Dim iZone As Int16 = DatabaseFuncs.LookupWeatherIDZone(sCityName) + 1
-        Dim iFanSys = Me
-        startDate = iFanSys.getStartDate(iZone)
+        Dim iZone As Int16 = DatabaseFuncs.LookupWeatherIDZone(Me.LocationCity) + 1
+        startDate = getStartDate(iZone)
 
         startDemandHours = startDate.Month - 1
         endDemandHours = DatePart("M", DateAdd(DateInterval.Day, 2, startDate)) - 1
@@ -742,19 +736,15 @@ Imports System.IO
                 DebugMessages = "Operating Mode: " & OperatingModes(j).Description
 
                 If DriveReplacementType(i) = FanProperties.DriveReplacementTypes.VSD Or DriveReplacementType(i) = FanProperties.DriveReplacementTypes.VSD_AND_RUBBER_CHAIN_DRIVE Then
-                    Dim iFanSystem = Me
-                    Dim dKWHProp = iFanSystem.GetKW_VSD(iFanSystem.ProposedFans(i), iFanSystem.OperatingModes(j))
-                    KW = dKWHProp
+                    KW = GetKW_VSD(ProposedFans(i), OperatingModes(j))
 
                 Else
 
-                    Dim iFanSystem = Me
-                    Dim dKWHProp = iFanSystem.GetKWProposed(iFanSystem.ProposedFans(i), iFanSystem.OperatingModes(j))
-                    KW = dKWHProp
+                    KW = GetKWProposed(ProposedFans(i), OperatingModes(j))
                 End If
 
                 If OperatingModes(j).IsOnPeak = True Then
-                    KWProptoned(0) = Math.Max(KWProptoned(0), KW(0))
+                    KWProposed(0) = Math.Max(KWProposed(0), KW(0))
 
                     If HourInputType = HourInputTypes.DAILY Then
                         If OperatingModes(j).Profile(startDemandHours) >= 1 Then
@@ -771,8 +761,8 @@ Imports System.IO
                     End If
                 End If
 
-                KWProptoned(1) += KW(1)
-                KWProptoned(2) += KW(2)
+                KWProposed(1) += KW(1)
+                KWProposed(2) += KW(2)
                 DebugMessages = "Proposed Fan kW [" & CStr(i) & "," & CStr(j) & "]: " & CStr(KW(0))
                 DebugMessages = "Proposed Fan kWh[" & CStr(i) & "," & CStr(j) & "]: " & CStr(KW(1))
                 DebugMessages = "Proposed Fan Hrs[" & CStr(i) & "," & CStr(j) & "]: " & CStr(KW(2))
@@ -780,12 +770,12 @@ Imports System.IO
             Next
         Next
 
-        KWProptoned(0) = IIf(HOURSOnPeak > 0, KWHBaselineOnPeak / HOURSOnPeak, 0)
-        DebugMessages = "Total Proposed kW =" & CStr(KWProptoned(0))
-        DebugMessages = "Total Proposed kWh=" & CStr(KWProptoned(1))
-        DebugMessages = "Total Proposed hrs=" & CStr(KWProptoned(2))
+        KWProposed(0) = IIf(HOURSOnPeak > 0, KWHBaselineOnPeak / HOURSOnPeak, 0)
+        DebugMessages = "Total Proposed kW =" & CStr(KWProposed(0))
+        DebugMessages = "Total Proposed kWh=" & CStr(KWProposed(1))
+        DebugMessages = "Total Proposed hrs=" & CStr(KWProposed(2))
 
-        Return KWProptoned
+        Return KWProposed
     End Function
 
     ''' <summary>
@@ -810,7 +800,7 @@ Imports System.IO
         ' Power data is first turned into a flow on the existing fan's curve, where the kW was
         ' measured, and written back to the mode's EstOperatingData, which the Qop line and
         ' SolveForVSD then read. ABORT_GOALSEEK is never reset here, so after one failed solve
-        ' every later call returns zeros until IniatializeMeasure runs.
+        ' every later call returns zeros until InitializeMeasure runs.
         If Me.DataType = DataTypes.POWER Then
             operatingMode.EstOperatingData = GetFlowFromKW(_BaselineFans(Array.IndexOf(_ProposedFans, fan)), operatingMode)
             DebugMessages = "Estimated Flow= " & CStr(operatingMode.EstOperatingData)
@@ -981,11 +971,9 @@ Imports System.IO
             ReportMessages = "Estimated Fan Flow Exceeds Fan Design Flow"
         End If
 
-        GetFlowFromKW = Qest
-
         DebugMessages = "*****************************************************************"
 
-        Return GetFlowFromKW
+        Return Qest
 
     End Function
 
@@ -1142,7 +1130,6 @@ Imports System.IO
         Else
             DriveEfficiency = 1
         End If
-        GetDriveEfficiency = DriveEfficiency
         DebugMessages = "Drive Efficiency= " & CStr(DriveEfficiency)
         Return DriveEfficiency
     End Function
@@ -1190,7 +1177,7 @@ Imports System.IO
         Dim myX As Double
         Dim nsb As Double
         Dim total_press As Double
-        Dim kW As Object
+        Dim Qop As Object
 
         ReDim Coef(9)
 
@@ -1203,9 +1190,9 @@ Imports System.IO
             Coef(0) = TotalStaticPressure / (DesignMaxFlow ^ 2)
         End If
 
-        kW = IIf(Me.DataType = DataTypes.FLOW, operatingMode.AvgOperatingData, operatingMode.EstOperatingData)
-        ax = Coef(0) * (kW ^ 2)
-        GS.SetFanVSDConstants(Coef, kW, Fan.Flow, ax, Fan.TotalStaticPressure)
+        Qop = IIf(Me.DataType = DataTypes.FLOW, operatingMode.AvgOperatingData, operatingMode.EstOperatingData)
+        ax = Coef(0) * (Qop ^ 2)
+        GS.SetFanVSDConstants(Coef, Qop, Fan.Flow, ax, Fan.TotalStaticPressure)
         Dim results() As String = GS.funGoalSeek(0, 0, 0, False, Me.DesignMaxFlow, 0.000001, False)
         If results(0) <> "OK" Then
             ABORT_GOALSEEK = True
