@@ -47,7 +47,7 @@ Friend Class FanSystem2
         iCurMeasureID = iMeasID
 
         ' The existing fans come before sheet 6 and the proposed ones after it.
-        Utils.SetFormHeader(Me, MeasureTypeIDToStr(53), IIf(IsExisting, "Sheet 2", "Sheet 7"))
+        Utils.SetFormHeader(Me, MeasureTypeIDToStr(MeasureType.TYPE_FAN_SYSTEM), IIf(IsExisting, "Sheet 2", "Sheet 7"))
         lblEquipDescp.Text = IIf(IsExisting, "Existing", "Proposed") & " Fan #" & CStr(FanNum)
 
         Me.SpcNavBar1.FinishEnabled = False
@@ -93,7 +93,7 @@ Friend Class FanSystem2
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' WM_SYSCOMMAND with SC_CLOSE: the close box asks first, as on the other sheets.
-        If m.Msg = &H112 And m.WParam.ToInt32 = &HF060 Then
+        If m.Msg = WM_SYSCOMMAND And m.WParam.ToInt32 = SC_CLOSE Then
             If Not Utils.HandleQueryUnload(Me) Then Exit Sub
         End If
         MyBase.WndProc(m)
@@ -238,8 +238,7 @@ Friend Class FanSystem2
     ''' </summary>
     Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SpcNavBar1.SaveClicked
         SaveData()
-        Dim nullConn As ADODB.Connection = Nothing
-        DatabaseFuncs.CopyFromWorkingDB(nullConn)
+        DatabaseFuncs.CopyFromWorkingDB(Nothing)
         LoadData()
     End Sub
 

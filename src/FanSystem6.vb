@@ -74,7 +74,7 @@ Friend Class FanSystem6
         iCurMeasureID = iMeasID
 
         iInstType = LookupMeasureInstallType(iCurMeasureID)
-        Utils.SetFormHeader(Me, MeasureTypeIDToStr(53), "Sheet 6")
+        Utils.SetFormHeader(Me, MeasureTypeIDToStr(MeasureType.TYPE_FAN_SYSTEM), "Sheet 6")
 
 
         lblSiteName.Text = LookupStringField("Name", "Site", "ID=" & iCurSiteID, "", Nothing)
@@ -125,7 +125,7 @@ Friend Class FanSystem6
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' WM_SYSCOMMAND with SC_CLOSE is the title-bar or system-menu close. If HandleQueryUnload
         ' returns False, the message is dropped and the form stays open.
-        If m.Msg = &H112 And m.WParam.ToInt32 = &HF060 Then
+        If m.Msg = WM_SYSCOMMAND And m.WParam.ToInt32 = SC_CLOSE Then
             If Not Utils.HandleQueryUnload(Me) Then Exit Sub
         End If
         MyBase.WndProc(m)
@@ -294,8 +294,7 @@ Friend Class FanSystem6
     ''' </summary>
     Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SpcNavBar1.SaveClicked
         SaveData()
-        Dim nullConn As ADODB.Connection = Nothing
-        DatabaseFuncs.CopyFromWorkingDB(nullConn)
+        DatabaseFuncs.CopyFromWorkingDB(Nothing)
         LoadData()
     End Sub
 
@@ -458,13 +457,13 @@ Friend Class FanSystem6
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SpcNavBar1.FinishClicked
     End Sub
 
-    Private Sub txtFullLoadEfficiency_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtFullLoadEfficiency.Leave
+    Private Sub txtFullLoadEfficiency_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtFullLoadEfficiency.Leave
 		' Reformats when the box loses focus, so "1234.567" becomes "1,234.57"; while typing, the
 		' text stays as typed.
 		If Trim(txtFullLoadEfficiency.Text) <> vbNullString Then txtFullLoadEfficiency.Text = Format(SafeCDbl(txtFullLoadEfficiency.Text), "#,##0.##")
 	End Sub
 
-    Private Sub txtMinOperatingSpeed_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMinOperatingSpeed.Leave
+    Private Sub txtMinOperatingSpeed_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMinOperatingSpeed.Leave
 		If Trim(txtMinOperatingSpeed.Text) <> vbNullString Then txtMinOperatingSpeed.Text = Format(SafeCDbl(txtMinOperatingSpeed.Text), "#,##0.##")
 	End Sub
 #End Region

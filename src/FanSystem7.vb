@@ -75,10 +75,9 @@ Private bSimplePayback As Boolean
 	End Sub
 	
 	Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-		' &H112 is WM_SYSCOMMAND and &HF060 is SC_CLOSE, so a close from the title bar or system
-		' menu goes through HandleQueryUnload first. If it returns False, the message is dropped
+		' A close from the title bar or system menu goes through HandleQueryUnload first. If it returns False, the message is dropped
 		' and the form stays open.
-		If m.Msg = &H112 And m.WParam.ToInt32 = &HF060 Then
+		If m.Msg = WM_SYSCOMMAND And m.WParam.ToInt32 = SC_CLOSE Then
 			If HandleQueryUnload(Me) = False Then Exit Sub
 		End If
 		
