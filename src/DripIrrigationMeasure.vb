@@ -131,7 +131,7 @@ Public Class DripIrrigationMeasure
             .PressureHead = CDbl(rs.Fields("Pressure").Value)
         End With
         ' A stored efficiency of zero falls back to 72 percent, which keeps the division in
-        ' CalcPumpEfficiency off zero.
+        ' CalcPumpKWHperAF off zero.
         If rs.Fields("OverallPumpEff").Value = 0 Then
             m_Site.OverallPumpEff = 72
         Else
@@ -300,10 +300,10 @@ Public Class DripIrrigationMeasure
                     ' one moves dCurDate forward past its days.
                     For i = iExCropType To 4
 
-                        ' CalcPumpEfficiency returns kWh per acre-foot, so the product is kWh.
+                        ' kWh per acre-foot times acre-feet gives kWh.
                         ' Example: TDH 200 ft at 72% overall efficiency gives 1.0241 × 200 / 0.72
                         ' = 284.5 kWh per AF.
-                        TotalExBL_AFinPhases += CalcPumpEfficiency(i, True) * CalcAFofWaterPump(i, True)
+                        TotalExBL_AFinPhases += CalcPumpKWHperAF(i, True) * CalcAFofWaterPump(i, True)
 
                     Next
 
@@ -313,7 +313,7 @@ Public Class DripIrrigationMeasure
 
                     For i = iExCropType To 4
 
-                        TotalPrBL_AFinPhases += CalcPumpEfficiency(i, False) * CalcAFofWaterPump(i, False)
+                        TotalPrBL_AFinPhases += CalcPumpKWHperAF(i, False) * CalcAFofWaterPump(i, False)
 
                     Next
 
@@ -357,13 +357,13 @@ Public Class DripIrrigationMeasure
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this returns kWh per acre-foot. About 1.024 kWh lifts one acre-foot one
+    ''' Returns kWh per acre-foot. About 1.024 kWh lifts one acre-foot one
     ''' foot, and that is divided by the overall pump efficiency as a fraction.
     ''' </summary>
-    Private Function CalcPumpEfficiency(ByVal iPhase As Short, _
+    Private Function CalcPumpKWHperAF(ByVal iPhase As Short, _
                                         ByVal bExisting As Boolean) As Double
 
-        Dim dblPumpEfficiency As Double
+        Dim dblKWHperAF As Double
         Dim dblTDHinFT As Double ' Ft
         Dim dblOverallPumpEfficiency As Double
         Dim dblPumpEffMult As Double
@@ -382,25 +382,25 @@ Public Class DripIrrigationMeasure
         dblOverallPumpEfficiency = (m_Site.OverallPumpEff / 100)
         dblPumpEffMult = 1.0241
 
-        dblPumpEfficiency = (dblPumpEffMult * dblTDHinFT) / dblOverallPumpEfficiency
+        dblKWHperAF = (dblPumpEffMult * dblTDHinFT) / dblOverallPumpEfficiency
 
-        CalcPumpEfficiency = dblPumpEfficiency
+        CalcPumpKWHperAF = dblKWHperAF
 
     End Function
 
     Private Sub Phase2Method(ByVal iPhase As Short)
 
         Select Case iPhase
-            Case 1
+            Case GrowthPhases.AB
                 iExMethod = m_CurInfo.LineItems(iCurItem).ExABMethod
                 iPrMethod = m_CurInfo.LineItems(iCurItem).PrABMethod
-            Case 2
+            Case GrowthPhases.BC
                 iExMethod = m_CurInfo.LineItems(iCurItem).ExBCMethod
                 iPrMethod = m_CurInfo.LineItems(iCurItem).PrBCMethod
-            Case 3
+            Case GrowthPhases.CD
                 iExMethod = m_CurInfo.LineItems(iCurItem).ExCDMethod
                 iPrMethod = m_CurInfo.LineItems(iCurItem).PrCDMethod
-            Case 4
+            Case GrowthPhases.DE
                 iExMethod = m_CurInfo.LineItems(iCurItem).ExDEMethod
                 iPrMethod = m_CurInfo.LineItems(iCurItem).PrDEMethod
             Case Else
@@ -438,7 +438,7 @@ Public Class DripIrrigationMeasure
 
         PumpLift = m_Site.PumpLift
 
-        FrictionHeadinFt = CalcFictionHead()
+        FrictionHeadinFt = CalcFrictionHead()
 
         OtherFriction = 0
 
@@ -451,7 +451,7 @@ Public Class DripIrrigationMeasure
     ''' distance. Example: 500 gpm in a 6 in pipe over 1000 ft gives about 1.92 ft per 100 ft, or
     ''' 19.2 ft in all.
     ''' </summary>
-    Private Function CalcFictionHead() As Double
+    Private Function CalcFrictionHead() As Double
         Dim A As Double
         Dim B As Short = 135 'Hazen-Williams friction Coeffecient
         Dim DistanceWellToSubMain As Double
@@ -463,7 +463,7 @@ Public Class DripIrrigationMeasure
         FlowRate = m_Site.Flow
         PipeDiameter = m_Site.PipeDiameter
 
-        CalcFictionHead = A * ((FlowRate / B) ^ 1.852) / (PipeDiameter ^ 4.87) * DistanceWellToSubMain / 100
+        CalcFrictionHead = A * ((FlowRate / B) ^ 1.852) / (PipeDiameter ^ 4.87) * DistanceWellToSubMain / 100
 
     End Function
 
@@ -542,7 +542,7 @@ Public Class DripIrrigationMeasure
 
         ' Row EToID 1 holds daily ETo per zone, with one column per month named by MonthName. A
         ' missing value gives 0.
-        dblETo = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(1) & " AND ZoneID =" & ZoneID, 0, Nothing)
+        dblETo = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(RainfallReferenceTypes.ETo_IN_PER_DAY) & " AND ZoneID =" & ZoneID, 0, Nothing)
 
         ETc = dblEtoGrowthCoefPhase * dblETo
 
@@ -553,10 +553,10 @@ Public Class DripIrrigationMeasure
 
     Private Function CalcPPTeff(ByVal iMonth As Short) As Double
         Dim PPT_perDay As Double
-        Dim RF_INCH As Double
+        Dim RunoffFraction As Double
         Dim PPTeff As Double
         Dim iOption As Short
-        Dim iMonthlyEto As Double
+        Dim dblMonthlyRainfall As Double
         Dim ZoneID As Short
         Dim DaysInMonth As Short
 
@@ -564,33 +564,33 @@ Public Class DripIrrigationMeasure
         ZoneID = m_Site.ETZone
 
         ' get rainfall
-        iMonthlyEto = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(4) & " AND ZoneID=" & CStr(ZoneID), 0, Nothing)
+        dblMonthlyRainfall = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(RainfallReferenceTypes.ETo_IN_RAINFALL) & " AND ZoneID=" & CStr(ZoneID), 0, Nothing)
 
         ' The divisor follows dCurDate's month through Month2Days, which returns 0 for a month
         ' outside 1 to 12.
         DaysInMonth = Month2Days(CShort(Month(dCurDate)))
 
-        PPT_perDay = iMonthlyEto / DaysInMonth
+        PPT_perDay = dblMonthlyRainfall / DaysInMonth
 
         ' get pre-process rain id
         Select Case m_CurInfo.LineItems(iCurItem).SoilType
             Case 1
-                iOption = 5
+                iOption = RainfallReferenceTypes.SLOPE_A_RUNOFF
             Case 2
-                iOption = 6
+                iOption = RainfallReferenceTypes.SLOPE_B_RUNOFF
             Case 3
-                iOption = 7
+                iOption = RainfallReferenceTypes.SLOPE_C_RUNOFF
             Case 4
-                iOption = 8
+                iOption = RainfallReferenceTypes.SLOPE_D_RUNOFF
         End Select
 
         ' Soil types 1 to 4 select runoff rows 5 to 8 (SLOPE_A to SLOPE_D), and any other soil
         ' type leaves iOption at 0.
-        RF_INCH = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(iOption) & " AND ZoneID=" & CStr(ZoneID), 0, Nothing)
+        RunoffFraction = LookupFloatField(MonthName(iMonth, False), "DripEToReferenceRainfallDef", "EToID=" & CStr(iOption) & " AND ZoneID=" & CStr(ZoneID), 0, Nothing)
 
         ' Effective rain is daily rain less the runoff fraction. Example: 3 in over 30 days with
         ' 0.2 runoff gives 0.1 × 0.8 = 0.08 in per day.
-        PPTeff = PPTeff + (PPT_perDay * (1 - RF_INCH))
+        PPTeff = PPTeff + (PPT_perDay * (1 - RunoffFraction))
 
         CalcPPTeff = PPTeff
 
@@ -627,11 +627,11 @@ Public Class DripIrrigationMeasure
     ''' The phase argument is not used, and the result is the whole season from planting to harvest
     ''' in days.
     ''' </summary>
-    Private Function GetDaysofPhase(ByVal iPhase) As Short
+    Private Function GetDaysofSeason(ByVal iPhase) As Short
         Dim i As Short
 
         i = iCurItem
-        GetDaysofPhase = DateDiff(DateInterval.Day, m_CurInfo.LineItems(i).PlantingDate, m_CurInfo.LineItems(i).HarvestDate)
+        GetDaysofSeason = DateDiff(DateInterval.Day, m_CurInfo.LineItems(i).PlantingDate, m_CurInfo.LineItems(i).HarvestDate)
 
     End Function
 
@@ -666,14 +666,14 @@ Public Class DripIrrigationMeasure
 
         ' return days per phase
         Select Case iPhase
-            Case 1
-                iTotalDays = CShort(dblABDur * GetDaysofPhase(iPhase))
-            Case 2
-                iTotalDays = CShort((dblCDDur - dblABDur) * GetDaysofPhase(iPhase))
-            Case 3
-                iTotalDays = CShort((dblEDur - dblCDDur) * GetDaysofPhase(iPhase))
-            Case 4
-                iTotalDays = CShort((1 - dblEDur) * GetDaysofPhase(iPhase))
+            Case GrowthPhases.AB
+                iTotalDays = CShort(dblABDur * GetDaysofSeason(iPhase))
+            Case GrowthPhases.BC
+                iTotalDays = CShort((dblCDDur - dblABDur) * GetDaysofSeason(iPhase))
+            Case GrowthPhases.CD
+                iTotalDays = CShort((dblEDur - dblCDDur) * GetDaysofSeason(iPhase))
+            Case GrowthPhases.DE
+                iTotalDays = CShort((1 - dblEDur) * GetDaysofSeason(iPhase))
             Case Else
                 iTotalDays = 0
         End Select
