@@ -403,7 +403,7 @@ Public Module CalcResults
         ''' </summary>
         Public Sub LoadMeasureResults(ByRef iID As Short, ByVal CurDB As ADODB.Connection)
             Dim objRS As ADODB.Recordset
-            Dim downstream As Integer
+            Dim iEarlyRetirement As Integer
             objRS = New ADODB.Recordset
 
             'Load from measure table
@@ -433,9 +433,9 @@ Public Module CalcResults
                 ' EarlyRetirement is a bit field. Bit 1 means early retirement and bit 2 means
                 ' upstream. For example, 3 sets both flags and 2 sets only HasUpstream.
                 ' SaveMeasureResults writes the same encoding.
-                downstream = CInt(objRS.Fields("EarlyRetirement").Value)
-                m_HasEarlyRetirement = CBool(IIf((downstream And 1) <> 0, True, False))
-                m_HasUpstream = CBool(IIf((downstream And 2) <> 0, True, False))
+                iEarlyRetirement = CInt(objRS.Fields("EarlyRetirement").Value)
+                m_HasEarlyRetirement = CBool(IIf((iEarlyRetirement And 1) <> 0, True, False))
+                m_HasUpstream = CBool(IIf((iEarlyRetirement And 2) <> 0, True, False))
 
                 If m_HasEarlyRetirement Then
                     m_EarlyRetirementKWH = CDbl(objRS.Fields("EarlyRetirementKWh").Value)

@@ -852,10 +852,10 @@ Module GlobalVars
 
         Dim iBlankMajor As Short = 0
         Dim iBlankMinor As Short = 0
-        Dim iBlanklBuild As Short = 0
-        GetDBVersion(dbConnBlank, iBlankMajor, iBlankMinor, iBlanklBuild)
+        Dim iBlankBuild As Short = 0
+        GetDBVersion(dbConnBlank, iBlankMajor, iBlankMinor, iBlankBuild)
 
-        If (iWorkingMajor <> iBlankMajor) Or (iWorkingMinor <> iBlankMinor) Or (iWorkingBuild <> iBlanklBuild) Then
+        If (iWorkingMajor <> iBlankMajor) Or (iWorkingMinor <> iBlankMinor) Or (iWorkingBuild <> iBlankBuild) Then
             bResult = True
         End If
 
