@@ -123,7 +123,7 @@ Module GlobalVars
     Public sDBDir As String
     Public sTemplateDir As String
     Public sManualDir As String
-    Public sEngangeDir As String
+    Public sEngageDir As String
     Public sEngageProcDir As String
     Public sDocDir As String
     Public sUpdateDir As String
@@ -701,7 +701,7 @@ Module GlobalVars
         sTemplateDir = sBaseDir & "Template" & c_SPC_YEAR & "\"
         sManualDir = sBaseDir & "Manual" & c_SPC_YEAR & "\"
         ' Unlike the other folders, this path has no trailing backslash.
-        sEngangeDir = sBaseDir & "Engage_SPC"
+        sEngageDir = sBaseDir & "Engage_SPC"
         sReportDir = sBaseDir & "Reports" & c_SPC_YEAR & "\"
         ' A blank value or "default" in any case selects CommonDocuments\SPC\SPC2011\. The two
         ' branches differ only in whether the folder path already ends with a backslash.
