@@ -75,8 +75,8 @@ Private bSimplePayback As Boolean
 	End Sub
 	
 	Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-		' A close from the title bar or system menu goes through HandleQueryUnload first. If it returns False, the message is dropped
-		' and the form stays open.
+		' A close from the title bar or system menu goes through HandleQueryUnload first. If it
+		' returns False, the message is dropped and the form stays open.
 		If m.Msg = WM_SYSCOMMAND And m.WParam.ToInt32 = SC_CLOSE Then
 			If HandleQueryUnload(Me) = False Then Exit Sub
 		End If
